@@ -19,6 +19,12 @@ Public Module GlobalVariables
         End Set
     End Property
 
+    Private Function SetIfChanged(Of T)(newValue As T, ByRef field As T) As Boolean
+        If EqualityComparer(Of T).Default.Equals(newValue, field) Then Return False
+        field = newValue
+        Return True
+    End Function
+
     ''' <summary>
     ''' Registers a callback for when properties change
     ''' </summary>
